@@ -17,6 +17,13 @@ Module ConversionData
         Public Entries As UnitEntry()    'the object inforamtion 'rows
         Public Factors() As Single    'the excell data 'rows
         Public AtmPressure As Single 'actually is here because am lazy to make new structure
+        Public ViewerFile() As ViewerFileEntry 'the services, slots 1 to 4
+        Public ActiveViewerFiles As Integer 'the number of services in use
+
+        Public Structure ViewerFileEntry
+            Public ViewerFileName As String 'viewer file path
+            Public ViewerFileFriendlyName As String 'service name
+        End Structure
     End Structure
 
     Public Structure UnitEntry

@@ -7,6 +7,16 @@ Partial Public Class CreateServiceForm
         AddHandler Me.Load, AddressOf CreateServiceForm_Load
     End Sub
 
+    Private Sub CreateServiceForm_Load(sender As Object, e As System.EventArgs)
+        If ConversionData.CurrentTable.ViewerFile Is Nothing Then ReDim ConversionData.CurrentTable.ViewerFile(4)
+
+        ' Show the services already stored, slot 1 in row 0.
+        For H = 0 To ConversionData.CurrentTable.ActiveViewerFiles - 1
+            ConversionData.FindControlByName(Me, "txteRCMFileName" & H).Text = ConversionData.CurrentTable.ViewerFile(H + 1).ViewerFileName
+            ConversionData.FindControlByName(Me, "txtServiceName" & H).Text = ConversionData.CurrentTable.ViewerFile(H + 1).ViewerFileFriendlyName
+        Next
+    End Sub
+
     Private Sub cmdContinue_Click(sender As Object, e As System.EventArgs) Handles cmdContinue.Click
         Dim TempMsg As New ACIMsgBox
 

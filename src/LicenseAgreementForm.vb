@@ -4,6 +4,8 @@ Imports System.Drawing.Printing
 
 Public Class LicenseAgreementForm
 
+    Friend Const LicenseKey As String = "Software\NORLETEC's eRCM MultiServices\"
+
     Private LegalText As String
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -21,7 +23,7 @@ Public Class LicenseAgreementForm
     Private Sub cmdAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAccept.Click
         Dim regKey As RegistryKey
         ' Opened writable so SetValue can store the acceptance.
-        regKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC's eRCM MultiServices\", True)
+        regKey = Registry.CurrentUser.OpenSubKey(LicenseKey, True)
         regKey.SetValue("LicenseAccept", "1")
         regKey.Close()
         Me.Close()

@@ -1,0 +1,16 @@
+' Stand-in for the outside UnitConversion library: only the members that ConversionData calls.
+Namespace UnitConversion
+
+    Public Enum UnitTypeEnum
+        TypePressure = 1
+        TypeFlowRate = 2
+    End Enum
+
+    Public Class UnitConvert
+        Inherits UserControl
+
+        Public Property DisplayUnitType As UnitTypeEnum
+        Public Property AtmPressure As Single
+    End Class
+
+End Namespace
