@@ -18,7 +18,7 @@ Namespace ACI_Message_Box
                 box.AutoSize = True
                 box.AutoSizeMode = AutoSizeMode.GrowAndShrink
                 box.FormBorderStyle = FormBorderStyle.FixedDialog
-                box.StartPosition = FormStartPosition.CenterParent
+                box.StartPosition = FormStartPosition.CenterScreen
                 box.AcceptButton = button
                 box.Controls.Add(layout)
                 box.ShowDialog()
