@@ -22,12 +22,14 @@ Partial Public Class CreateServiceForm
 
         'Initialize the active services count.
         Dim ActiveSvcs As Integer = 0
+        ' The rows go into a copy of the slots, which is stored only once every row has passed.
+        Dim Files() As ConversionData.ConversionTable.ViewerFileEntry = ConversionData.CurrentTable.ViewerFile.Clone()
 
         For H = 0 To 3
 
-            ' Clears slots 1 to 4 as the loop goes. Saved entries are packed toward slot 1, so a
-            ' slot written later in the loop has always been cleared first.
-            ConversionData.CurrentTable.ViewerFile(H + 1).ViewerFileName = ""
+            ' Clears slots 1 to 4 of the copy as the loop goes. Saved entries are packed toward
+            ' slot 1, so a slot written later in the loop has always been cleared first.
+            Files(H + 1).ViewerFileName = ""
 
 
             ' The lookup depends on the control names ending in 0 to 3, so renaming a text box
@@ -44,8 +46,8 @@ Partial Public Class CreateServiceForm
                         ActiveSvcs += 1
                         ' Active rows are packed without gaps. With rows 0 and 2 filled and row 1
                         ' empty, row 0 goes to slot 1 and row 2 to slot 2.
-                        ConversionData.CurrentTable.ViewerFile(ActiveSvcs).ViewerFileName = NewFile
-                        ConversionData.CurrentTable.ViewerFile(ActiveSvcs).ViewerFileFriendlyName = Trim(T.Text)
+                        Files(ActiveSvcs).ViewerFileName = NewFile
+                        Files(ActiveSvcs).ViewerFileFriendlyName = Trim(T.Text)
                     Else
 
                         With New ACIMsgBox
@@ -53,9 +55,8 @@ Partial Public Class CreateServiceForm
                                 & NewFile, , gRM.GetString("sMsgBoxTitle"), , _
                                 gRM.GetString("sOk"))
                         End With
-                        ' Leaving here keeps the form open and leaves ActiveViewerFiles unchanged,
-                        ' while the slots already cleared or written in this pass stay as they
-                        ' are.
+                        ' Leaving here keeps the form open and leaves the stored slots and
+                        ' ActiveViewerFiles unchanged.
                         Exit Sub
                     End If
                 Else
@@ -71,7 +72,8 @@ Partial Public Class CreateServiceForm
             End If
         Next
 
-        'Set the number of active viewer files.
+        'Store the slots and set the number of active viewer files.
+        ConversionData.CurrentTable.ViewerFile = Files
         ConversionData.CurrentTable.ActiveViewerFiles = ActiveSvcs
 
         Me.Close()
@@ -209,8 +211,8 @@ Partial Public Class CreateServiceForm
 
         Dim Txt As TextBox = CType(sender, TextBox)
         ext = System.IO.Path.GetExtension(FileList(0))
-        ' The comparison is case-sensitive, so a file ending in ".RVF" is not taken.
-        If ext = ".rvf" Then
+        ' The comparison ignores case, so a file ending in ".RVF" is taken too.
+        If LCase(ext) = ".rvf" Then
             Txt.Text = FileList(0)
         Else
             GoTo GetOut

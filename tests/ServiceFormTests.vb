@@ -59,12 +59,16 @@ Public Class ServiceFormTests
     End Sub
 
     <Fact>
-    Public Sub ContinueShowsTheMessageAndStaysOpenForAMissingNameOrFile()
-        Dim unnamed As String = ViewerFile("unnamed.rvf"), missing As String = Path.Combine(Path.GetTempPath(), "missing.rvf")
+    Public Sub ContinueShowsTheMessageAndStaysOpenForAMissingNameOrFileAndKeepsTheStoredServices()
+        Dim stored As String = ViewerFile("stored.rvf"), missing As String = Path.Combine(Path.GetTempPath(), "missing.rvf")
+        ReDim ConversionData.CurrentTable.ViewerFile(4)
+        ConversionData.CurrentTable.ViewerFile(1).ViewerFileName = stored
+        ConversionData.CurrentTable.ActiveViewerFiles = 1
         Using form As New CreateServiceForm
             form.Show()
-            For Each row In {New With {.File = unnamed, .Message = "sUnitNeedsName"}, New With {.File = missing, .Message = "sInvalidViewerFile"}}
-                form.txteRCMFileName1.Text = row.File
+            form.txtServiceName0.Text = ""
+            For Each row In {New With {.File = stored, .Message = "sUnitNeedsName"}, New With {.File = missing, .Message = "sInvalidViewerFile"}}
+                form.txteRCMFileName0.Text = row.File
                 Dim shown As String = "", title As String = ""
                 WhenFormOpens(Sub(dialog)
                                     shown = DialogText(dialog)
@@ -76,7 +80,8 @@ Public Class ServiceFormTests
                 Assert.Equal(gRM.GetString(row.Message) & vbNewLine & vbNewLine & row.File, shown)
                 Assert.Equal(gRM.GetString("sMsgBoxTitle"), title)
                 Assert.True(form.Visible)
-                Assert.Equal(0, ConversionData.CurrentTable.ActiveViewerFiles)
+                Assert.Equal(1, ConversionData.CurrentTable.ActiveViewerFiles)
+                Assert.Equal(stored, ConversionData.CurrentTable.ViewerFile(1).ViewerFileName)
             Next
         End Using
     End Sub
