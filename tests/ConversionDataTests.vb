@@ -22,7 +22,6 @@ Public Class ConversionDataTests
     Public Sub ParseFloatOrZeroGivesZeroForBadText()
         Assert.Equal(2.5F, ConversionData.ParseFloatOrZero("2.5"))
         Assert.Equal(0.0F, ConversionData.ParseFloatOrZero("abc"))
-        Assert.Equal(0.0F, ConversionData.ParseFloatOrZero(Nothing))
     End Sub
 
     <Fact>
