@@ -196,7 +196,7 @@ Partial Public Class CreateServiceForm
 
 #Region " Drag and Drop "
 
-    Private Sub TextBox1_DragDrop(sender As Object,
+    Private Sub txteRCMFileName_DragDrop(sender As Object,
                              e As System.Windows.Forms.DragEventArgs) _
                              Handles txteRCMFileName0.DragDrop, _
                              txteRCMFileName1.DragDrop, _
@@ -223,7 +223,7 @@ GetOut:
 
     End Sub
 
-    Private Sub TextBox1_DragEnter(sender As Object, _
+    Private Sub txteRCMFileName_DragEnter(sender As Object, _
                                   e As System.Windows.Forms.DragEventArgs) _
                                   Handles txteRCMFileName0.DragEnter, _
                                   txteRCMFileName1.DragEnter, _

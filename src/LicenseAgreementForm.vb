@@ -8,7 +8,7 @@ Public Class LicenseAgreementForm
 
     Private LegalText As String
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LicenseAgreementForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtLegal.SelectionStart = 0
         txtLegal.SelectionLength = 0
         txtLegal.Select()
@@ -29,7 +29,7 @@ Public Class LicenseAgreementForm
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
+    Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
 
         ' PrintPage consumes LegalText, so every print restarts from the full agreement.
         LegalText = txtLegal.Text
