@@ -68,13 +68,11 @@ Module ConversionData
     End Function
 
     Function FindControlByName(ByVal parent As Windows.Forms.Control, ByVal controlName As String) As Windows.Forms.Control
-        Dim result As Windows.Forms.Control
         ' Searches direct children only, so a control inside a panel is not found; the first match
         ' wins and Nothing means none.
         For Each child As Windows.Forms.Control In parent.Controls
             If child.Name = controlName Then
-                result = child
-                Return result
+                Return child
             End If
         Next
         Return Nothing

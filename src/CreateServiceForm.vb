@@ -18,8 +18,6 @@ Partial Public Class CreateServiceForm
     End Sub
 
     Private Sub cmdContinue_Click(sender As Object, e As System.EventArgs) Handles cmdContinue.Click
-        Dim TempMsg As New ACIMsgBox
-
         'Initialize the active services count.
         Dim ActiveSvcs As Integer = 0
         ' The rows go into a copy of the slots, which is stored only once every row has passed.
@@ -158,8 +156,6 @@ Partial Public Class CreateServiceForm
                                             txtServiceName2.Leave, _
                                             txtServiceName3.Leave
 
-        Dim Txt As TextBox = CType(sender, TextBox)
-
         blnHaveEntered = False
     End Sub
 
@@ -206,7 +202,6 @@ Partial Public Class CreateServiceForm
 
         ' Only the first dropped file is used and any others are ignored.
         Dim FileList() As String = e.Data.GetData(DataFormats.FileDrop)
-        Dim TempMsg As New ACIMsgBox
         Dim ext As String
 
         Dim Txt As TextBox = CType(sender, TextBox)
