@@ -209,12 +209,7 @@ Partial Public Class CreateServiceForm
         ' The comparison ignores case, so a file ending in ".RVF" is taken too.
         If LCase(ext) = ".rvf" Then
             Txt.Text = FileList(0)
-        Else
-            GoTo GetOut
         End If
-
-GetOut:
-
 
     End Sub
 
