@@ -86,7 +86,7 @@ Public Class ServiceFormTests
         End Using
     End Sub
 
-    Private Shared Sub Raise(ByVal box As TextBox, ByVal handler As String, ByVal e As EventArgs)
+    Private Shared Sub Raise(ByVal box As TextBox, ByVal handler As String, ByVal e As Object)
         GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {e})
     End Sub
 
@@ -107,9 +107,7 @@ Public Class ServiceFormTests
     Private Shared Sub PressReturn(ByVal box As TextBox)
         For Each code As Integer In {&H100, &H102}
             Dim key As Message = Message.Create(box.Handle, code, New IntPtr(13), IntPtr.Zero)
-            If Not box.PreProcessMessage(key) Then
-                GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {key})
-            End If
+            If Not box.PreProcessMessage(key) Then Raise(box, "WndProc", key)
         Next
     End Sub
 
