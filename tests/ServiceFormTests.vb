@@ -18,6 +18,8 @@ Public Class ServiceFormTests
         Using form As New CreateServiceForm
             form.Show()
             form.txteRCMFileName2.Text = "before"
+            ' Mono's dialog otherwise opens in the folder it last showed, which may be gone.
+            form.OpenFileDialog.InitialDirectory = Path.GetTempPath()
             WhenFormOpens(Sub(dialog) ClickButton(dialog, "Cancel"))
             form.cmdBrowse2.PerformClick()
             Assert.Equal("before", form.txteRCMFileName2.Text)
