@@ -1,6 +1,3 @@
-Imports System.IO
-Imports Microsoft.Win32
-
 ''' <summary>Each test leaves the program's key as it found it.</summary>
 Public Class LicenseAgreementTests
     Implements IDisposable

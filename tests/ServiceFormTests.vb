@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-
 Public Class ServiceFormTests
 
     Public Sub New()
